@@ -58,7 +58,7 @@ Public Class HebGrePicker
             Return dtp1.Visible
         End Get
         Set
-            dtp1.Enabled = Value
+            dtp1.Visible = Value
         End Set
     End Property
 
@@ -135,6 +135,8 @@ Public Class HebGrePicker
             CmbHyear.SelectedIndex = Hyear - myHyearFirstYear
             CmbHmonthReset()
         End If
+        ' Runs before the month is selected, because a new year rebuilds the month list.
+        WeekNum_Update(NJD)
         Try
             CmbHmonth.SelectedIndex = Hmonth - 1
         Catch ex As Exception
@@ -149,7 +151,6 @@ Public Class HebGrePicker
         CmbLmonth.SelectedIndex = Lmonth
         CmbLyear.SelectedIndex = Lyear - myLyearFirstYear
 
-        WeekNum_Update(NJD)
         ' Only the time part is shown, so the base date does not matter.
         dtp1.Value = New Date(2000, 1, 1).AddHours(Hrs)
 
@@ -327,8 +328,9 @@ Public Class HebGrePicker
 
     Private Sub CmbHyear_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbHyear.SelectedIndexChanged
         If NoEvents Then Exit Sub
+        Dim prevHyear As Short = Hyear
         Hyear = myHyearFirstYear + CmbHyear.SelectedIndex
-        ChangeHyear()
+        ChangeHyear(prevHyear)
         HDTNJD(myJD, ML.nTimeZone, ML.nSummer, Hyear, Hmonth, Hday, Hrs)
         aaRefresh(myJD)
     End Sub
@@ -336,18 +338,11 @@ Public Class HebGrePicker
     ''' Moving from a 13-month year to a 12-month year lowers a month number above 6 by one. The
     ''' reverse raises a month number above 5 by one. Either change rebuilds the month list.
     ''' </summary>
-    Private Sub ChangeHyear()
-        Static prevHyear As Integer
-        ' prevHyear is 0 only on the first call, so that call just builds the list.
-        If prevHyear = 0 Then
-            CmbHmonthReset()
-        Else
-            If ModHebDate.SignYear(Hyear) = "פשוטה" And
-           ModHebDate.SignYear(prevHyear) = "מעוברת" And Hmonth > 6 Then Hmonth -= 1 : CmbHmonthReset()
-            If ModHebDate.SignYear(Hyear) = "מעוברת" And
-            ModHebDate.SignYear(prevHyear) = "פשוטה" And Hmonth > 5 Then Hmonth += 1 : CmbHmonthReset()
-        End If
-        prevHyear = Hyear
+    Private Sub ChangeHyear(ByVal prevHyear As Integer)
+        If ModHebDate.SignYear(Hyear) = "פשוטה" And
+       ModHebDate.SignYear(prevHyear) = "מעוברת" And Hmonth > 6 Then Hmonth -= 1 : CmbHmonthReset()
+        If ModHebDate.SignYear(Hyear) = "מעוברת" And
+        ModHebDate.SignYear(prevHyear) = "פשוטה" And Hmonth > 5 Then Hmonth += 1 : CmbHmonthReset()
     End Sub
 
     Private Sub CmbShabatName_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbShabatName.SelectedIndexChanged
