@@ -383,7 +383,11 @@ Public Class HebGrePicker
 
     Private Sub CmbLyear_KeyDown(sender As Object, e As KeyEventArgs) Handles CmbLyear.KeyDown
         If e.KeyCode = Keys.Enter Then
-            Lyear = CType(CmbLyear.Text, Int16)
+            ' Text that is no year within Int16 leaves the year as it is.
+            Try
+                Lyear = CType(CmbLyear.Text, Int16)
+            Catch ex As Exception
+            End Try
             LDTNJD(myJD, ML.nTimeZone, ML.nSummer, Lyear, Lmonth, Lday, Hrs)
             aaRefresh(myJD)
         End If

@@ -88,8 +88,13 @@ Public Class PickerTests
         Assert.EndsWith("3 March 2025", Shown())
         Pick("CmbLyear", "2026")
         Assert.EndsWith("3 March 2026", Shown())
+        Dim enterYear = GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance)
         Combo("CmbLyear").Text = "2027"
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Combo("CmbLyear"), {New KeyEventArgs(Keys.Enter)})
+        enterYear.Invoke(Combo("CmbLyear"), {New KeyEventArgs(Keys.Enter)})
+        Assert.Equal("רביעי ויקהל כד אדר א׳ התשפז 3 March 2027", Shown())
+        ' Text that is no year keeps the date shown.
+        Combo("CmbLyear").Text = "abc"
+        enterYear.Invoke(Combo("CmbLyear"), {New KeyEventArgs(Keys.Enter)})
         Assert.Equal("רביעי ויקהל כד אדר א׳ התשפז 3 March 2027", Shown())
         Assert.Equal(Picker.prJD, LastJD)
     End Sub
