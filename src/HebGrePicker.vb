@@ -167,13 +167,13 @@ Public Class HebGrePicker
     ''' </summary>
     Private Sub WeekNum_Update(ByVal NJD As Long)
         Static lastHyear As Short
-        Dim SsharitJD As Double = 0
-        HDTNJD(SsharitJD, ML.nTimeZone, ML.nSummer, Hyear, 1, 1, 12.0)
-        Dim dd As Short = NjdToDay(SsharitJD, ML)
+        Dim YearStartJD As Double = 0
+        HDTNJD(YearStartJD, ML.nTimeZone, ML.nSummer, Hyear, 1, 1, 12.0)
+        Dim DayOfWeekAtFirstJD As Short = NjdToDay(YearStartJD, ML)
         ' Counts weeks from the week that holds day 1 of month 1, with weekdays numbered 1 to 7.
         ' For example, if day 1 falls on weekday 3 and NJD is 10 days later, dif = 10 + 3 - 1 =
         ' 12, so NumWeeks = 2.
-        Dim dif As Integer = NJD - SsharitJD + dd - 1
+        Dim dif As Integer = NJD - YearStartJD + DayOfWeekAtFirstJD - 1
         NumWeeks = Int(dif / 7) + 1
         If Hyear <> lastHyear Then
             CmbShabatNameReset()
@@ -212,13 +212,13 @@ Public Class HebGrePicker
         ' years, 5600 to 6000.
         Dim ArrayHYear(6000 - myHyearFirstYear) As Object
         Dim ArrayLYear(6000 - myHyearFirstYear) As Object
-        For HySg As Integer = myHyearFirstYear To 6000
+        For HebYear As Integer = myHyearFirstYear To 6000
             If InterfaceLanguage <> 1 Then
-                ArrayHYear(HySg - myHyearFirstYear) = HySg.ToString
+                ArrayHYear(HebYear - myHyearFirstYear) = HebYear.ToString
             Else
-                ArrayHYear(HySg - myHyearFirstYear) = Gim(HySg, False)
+                ArrayHYear(HebYear - myHyearFirstYear) = Gim(HebYear, False)
             End If
-            ArrayLYear(HySg - myHyearFirstYear) = (HySg - 3761).ToString
+            ArrayLYear(HebYear - myHyearFirstYear) = (HebYear - 3761).ToString
         Next
         CmbHyear.Items.AddRange(ArrayHYear)
         CmbLyear.Items.AddRange(ArrayLYear)
@@ -253,20 +253,20 @@ Public Class HebGrePicker
         Dim n As Integer = 0
         Dim ar(100) As Object
         CmbShabatName.Items.Clear()
-        Dim Year30 As Short = 12
+        Dim MonthsInYear As Short = 12
         If ModHebDate.SignYear(Hyear) = "מעוברת" Then
-            Year30 = 13
+            MonthsInYear = 13
         End If
-        For Hm As Integer = 1 To Year30
+        For Hm As Integer = 1 To MonthsInYear
             For Hd As Integer = 1 To HebMonthDaysCount(Hyear, Hm)
                 Dim ShabatDate As CSS.Hebrew_Date
                 ShabatDate.Year = Hyear
                 ShabatDate.Month = Hm
                 ShabatDate.Day = Hd
-                Dim b As Double = JdToDay(ModHebDate.HebDateToJd(ModHebDate.HebrewDate(Hyear, Hm, Hd, 12.0), ML.nTimeZone + ML.nSummer), ML.nSummer + ML.nTimeZone)
+                Dim DayOfWeekNum As Double = JdToDay(ModHebDate.HebDateToJd(ModHebDate.HebrewDate(Hyear, Hm, Hd, 12.0), ML.nTimeZone + ML.nSummer), ML.nSummer + ML.nTimeZone)
                 ' Only days whose weekday is 7 get a name. ReDim then trims the array to n+1
                 ' entries.
-                If (b = 7) Then ar(n) = ModHebDate.Parasha(ShabatDate, IsChool(ML), False) : n += 1
+                If (DayOfWeekNum = 7) Then ar(n) = ModHebDate.Parasha(ShabatDate, IsChool(ML), False) : n += 1
             Next
         Next
         ' Adds a final entry so the week index after the last Shabbat of the year still has an
@@ -347,16 +347,16 @@ Public Class HebGrePicker
 
     Private Sub CmbShabatName_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbShabatName.SelectedIndexChanged
         If NoEvents Then Exit Sub
-        Dim m As Integer
-        Dim d As Integer
-        d = CmbShabatName.SelectedIndex + 1
-        m = CmbWeekDay.SelectedIndex
-        Dim SsharitJD As Double
-        HDTNJD(SsharitJD, ML.nTimeZone, ML.nSummer, Hyear, 1, 1, Hrs)
-        Dim DayNameAtFirstJD As Integer = NjdToDay(SsharitJD, ML)
-        ' Week d starts (d-1)*7 days after day 1, shifted to the chosen weekday. For example, day
-        ' 1 on weekday 3, week 2 and weekday 7 give 7 + 4 = 11 days after day 1.
-        myJD = SsharitJD + (d - 1) * 7 + (m - DayNameAtFirstJD)
+        Dim ChosenDayOfWeek As Integer
+        Dim Week As Integer
+        Week = CmbShabatName.SelectedIndex + 1
+        ChosenDayOfWeek = CmbWeekDay.SelectedIndex
+        Dim YearStartJD As Double
+        HDTNJD(YearStartJD, ML.nTimeZone, ML.nSummer, Hyear, 1, 1, Hrs)
+        Dim DayOfWeekAtFirstJD As Integer = NjdToDay(YearStartJD, ML)
+        ' The chosen week starts (Week-1)*7 days after day 1, shifted to the chosen weekday. For
+        ' example, day 1 on weekday 3, week 2 and weekday 7 give 7 + 4 = 11 days after day 1.
+        myJD = YearStartJD + (Week - 1) * 7 + (ChosenDayOfWeek - DayOfWeekAtFirstJD)
         aaRefresh(myJD)
     End Sub
 
