@@ -142,9 +142,6 @@ Public Class HebGrePicker
         Catch ex As Exception
 
         End Try
-        Dim monthText As String
-
-        monthText = CmbHmonth.Text
         ' Day index equals the day number because the list starts at "0". Month index equals the
         ' month number because index 0 is "-".
         CmbLday.SelectedIndex = Lday
@@ -188,8 +185,6 @@ Public Class HebGrePicker
 
     Public Sub ResetCombox()
         Me.Visible = False
-        Dim sL(14) As Short
-        Dim n As Integer = 0
         CmbHday.Items.Clear()
         CmbLmonth.Items.Clear()
         CmbWeekDay.Items.Clear()
