@@ -59,14 +59,14 @@ Public Module ModHebDate
                     Count(If(s < Nisan15, 0, If(s <= Nisan15 + 112, 1, 2))) += 1
                 End If
             Next
-            Dim Joined(52) As Boolean, Next1 As Integer = Count(0)
+            Dim Joined(52) As Boolean, FirstAfterPesach As Integer = Count(0)
             If Not Leap Then
-                Next1 = 25
+                FirstAfterPesach = 25
                 Joined(21) = Count(0) = 24
             End If
-            Dim Joins As Integer = 44 - Next1 - Count(1)
+            Dim Joins As Integer = 44 - FirstAfterPesach - Count(1)
             For Each p As Integer In If(Leap, {41, 38}, {26, 28, 41, 31, 38})
-                If Joins > 0 And p >= Next1 Then Joined(p) = True : Joins -= 1
+                If Joins > 0 And p >= FirstAfterPesach Then Joined(p) = True : Joins -= 1
             Next
             Dim NextDay As Integer = (NewYear(HD.Year + 1) + 1) Mod 7
             Joined(50) = NextDay = 4 Or NextDay = 6
